@@ -1,4 +1,9 @@
 Class App
+    Shared Sub Main()
+        If PrevInstance Then Return
+        Application.Run(New fmAPItemImg)
+    End Sub
+
     Shared ReadOnly Property Path() As String
         Get
             Return Application.StartupPath

@@ -600,7 +600,9 @@ ErrHandler:
                 IO.File.Delete(vToFile)
             End If
             ' Saves in the source image's own format, even though the name ends in .jpg.
-            vBmp.Save(vToFile, vFormat)
+            Using vStream As New IO.FileStream(vToFile, IO.FileMode.Create)
+                vBmp.Save(vStream, vFormat)
+            End Using
             If FileExists(vToFile) Then
                 ' In AVM mode the photo is only saved locally and is not queued for upload.
                 If msAVMMode = "Y" Then

@@ -1,0 +1,212 @@
+' Stand-in for the maker's shared framework (Fits.Base): globals, INI reader and writer, log,
+' error reporting, string, colour and image helpers, and FitsCollection.
+Imports System.IO
+
+Namespace Global.Fits.Base
+
+    Public Module FitsGlobal
+        Public gINIFile As String = ""
+        Public gCntStr As String = ""
+        Public gCalendar As String = "yyyy-MM-dd"
+        Public gUserID As String = ""
+        Public vSQL As String = ""
+
+        Public Sub InitGlobal(ByVal psININame As String, ByVal psPath As String)
+            gINIFile = Path.Combine(psPath, psININame)
+            gUserID = Environment.UserName
+        End Sub
+
+        ' Key of section PARAM in gINIFile.
+        Public Function getIni(ByVal psKey As String) As String
+            Return getIni(gINIFile, "PARAM", psKey)
+        End Function
+
+        Public Function getIni(ByVal psSection As String, ByVal psKey As String) As String
+            Return getIni(gINIFile, psSection, psKey)
+        End Function
+
+        ' The value of psKey in [psSection] of psFile; "" when absent.
+        Public Function getIni(ByVal psFile As String, ByVal psSection As String, ByVal psKey As String) As String
+            If Not File.Exists(psFile) Then Return ""
+            Dim sSection As String = ""
+            For Each sLine As String In File.ReadAllLines(psFile)
+                sLine = sLine.Trim()
+                If sLine.StartsWith("[") AndAlso sLine.EndsWith("]") Then
+                    sSection = sLine.Substring(1, sLine.Length - 2).Trim()
+                ElseIf sSection.Equals(psSection, StringComparison.OrdinalIgnoreCase) AndAlso sLine.Contains("=") Then
+                    Dim ix As Integer = sLine.IndexOf("="c)
+                    If sLine.Substring(0, ix).Trim().Equals(psKey, StringComparison.OrdinalIgnoreCase) Then
+                        Return sLine.Substring(ix + 1).Trim()
+                    End If
+                End If
+            Next
+            Return ""
+        End Function
+
+        ' Writes psKey=psValue into [psSection] of psFile, keeping the file's other lines.
+        Public Sub putIni(ByVal psFile As String, ByVal psSection As String, ByVal psKey As String, ByVal psValue As String)
+            Dim oLines As New List(Of String)
+            If File.Exists(psFile) Then oLines.AddRange(File.ReadAllLines(psFile))
+            Dim sSection As String = ""
+            Dim ixSectionEnd As Integer = -1
+            For ii As Integer = 0 To oLines.Count - 1
+                Dim sLine As String = oLines(ii).Trim()
+                If sLine.StartsWith("[") AndAlso sLine.EndsWith("]") Then
+                    sSection = sLine.Substring(1, sLine.Length - 2).Trim()
+                ElseIf sSection.Equals(psSection, StringComparison.OrdinalIgnoreCase) Then
+                    If sLine <> "" Then ixSectionEnd = ii
+                    If sLine.Contains("=") AndAlso sLine.Substring(0, sLine.IndexOf("="c)).Trim().Equals(psKey, StringComparison.OrdinalIgnoreCase) Then
+                        oLines(ii) = psKey & "=" & psValue
+                        File.WriteAllLines(psFile, oLines)
+                        Return
+                    End If
+                End If
+                If sSection.Equals(psSection, StringComparison.OrdinalIgnoreCase) AndAlso ixSectionEnd < 0 Then ixSectionEnd = ii
+            Next
+            If ixSectionEnd < 0 Then
+                oLines.Add("[" & psSection & "]")
+                ixSectionEnd = oLines.Count - 1
+            End If
+            oLines.Insert(ixSectionEnd + 1, psKey & "=" & psValue)
+            File.WriteAllLines(psFile, oLines)
+        End Sub
+
+        ' A dated line appended to the program's log file.
+        Public Sub WriteLog(ByVal psMsg As String)
+            Try
+                Dim sFile As String = Path.Combine(Application.StartupPath, Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".log")
+                File.AppendAllText(sFile, Format(Now, "yyyy-MM-dd HH:mm:ss") & " " & psMsg & Environment.NewLine)
+            Catch
+            End Try
+        End Sub
+
+        ' The current error, logged and shown.
+        Public Sub ErrorProc(ByVal psProc As String)
+            Dim sMsg As String = psProc & ": " & Err.Number & " " & Err.Description
+            WriteLog(sMsg)
+            Global.Fits.Dialogs.frmMsg.ShowMsg(sMsg, psProc, False)
+        End Sub
+
+        ' The current error, logged only.
+        Public Sub ErrorSave(ByVal psProc As String, ByVal psMsg As String)
+            WriteLog(psProc & ": " & Err.Number & " " & Err.Description & " " & psMsg)
+        End Sub
+
+        ' No translation table exists: texts stay as written.
+        Public Function _T(ByVal psText As String, ByVal psKey As String) As String
+            Return psText
+        End Function
+
+        ' Every caption of the form through _T.
+        Public Sub initCaption(ByVal pControl As Control)
+            pControl.Text = _T(pControl.Text, pControl.Name)
+            For Each oChild As Control In pControl.Controls
+                initCaption(oChild)
+            Next
+        End Sub
+
+        Public Function FileExists(ByVal psFile As String) As Boolean
+            Return File.Exists(psFile)
+        End Function
+
+        Public Function DirExists(ByVal psDir As String) As Boolean
+            Return Directory.Exists(psDir)
+        End Function
+
+        Public Function ValFS(ByVal pValue As Object) As Double
+            Return Val(pValue & "")
+        End Function
+
+        Public Function LeftFS(ByVal psText As String, ByVal piLen As Integer) As String
+            Return Left(psText & "", piLen)
+        End Function
+
+        Public Function RightFS(ByVal psText As String, ByVal piLen As Integer) As String
+            Return Right(psText & "", piLen)
+        End Function
+
+        ' A number given as text is formatted as a number: FormatFS("5", "000") = "005".
+        Public Function FormatFS(ByVal pValue As Object, ByVal psFormat As String) As String
+            If IsNumeric(pValue) Then Return Format(CDbl(pValue), psFormat)
+            Return Format(pValue, psFormat)
+        End Function
+
+        ' A SQL text literal, quotes doubled; pbUnicode gives SQL Server's N'...'.
+        Public Function QuotStr(ByVal psText As String, ByVal pbUnicode As Boolean) As String
+            Return If(pbUnicode, "N'", "'") & (psText & "").Replace("'", "''") & "'"
+        End Function
+
+        ' The code of each character: 5 decimal digits for base 10, else 4 hex digits.
+        Public Function HexDump(ByVal psText As String, ByVal piBase As Integer) As String
+            Dim sb As New Text.StringBuilder
+            For Each c As Char In psText & ""
+                If piBase = 10 Then sb.Append(AscW(c).ToString("00000")) Else sb.Append(AscW(c).ToString("X4"))
+            Next
+            Return sb.ToString()
+        End Function
+
+        ' "&H..." colour text (&HBBGGRR, as VB6 writes it) to a Color, else pDefault.
+        Public Function TranlateColor(ByVal psText As String, ByVal pDefault As Color, ByVal pbBackColor As Boolean) As Color
+            Try
+                If LeftFS(psText, 2).ToUpper() = "&H" Then Return ColorTranslator.FromOle(CInt(Val(psText)))
+            Catch
+            End Try
+            Return pDefault
+        End Function
+
+        ' Stored passwords of 4 characters or more are kept in this stand-in's own encoding:
+        ' each character's code raised by 3, the whole reversed ("1234" is stored as "7654").
+        Public Function DecryptPWD(ByVal psText As String) As String
+            Dim sb As New Text.StringBuilder
+            For ii As Integer = psText.Length - 1 To 0 Step -1
+                sb.Append(ChrW(AscW(psText(ii)) - 3))
+            Next
+            Return sb.ToString()
+        End Function
+
+        ' The image read through a stream, so the file is not locked and keeps its RawFormat.
+        Public Function LoadImageFromFile(ByVal psFile As String) As Image
+            Return Image.FromStream(New MemoryStream(File.ReadAllBytes(psFile)))
+        End Function
+
+        Public Sub DoEvents()
+            Application.DoEvents()
+        End Sub
+
+        Public Sub Pause(ByVal pdSeconds As Double)
+            Dim dEnd As Date = Now.AddSeconds(pdSeconds)
+            While Now < dEnd
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            End While
+        End Sub
+    End Module
+
+    ' Items by index in order, and by key.
+    Public Class FitsCollection(Of T)
+        Private mKeys As New List(Of String)
+        Private mItems As New Dictionary(Of String, T)
+
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return mKeys.Count
+            End Get
+        End Property
+
+        Public Function ContainsKey(ByVal psKey As String) As Boolean
+            Return mItems.ContainsKey(psKey)
+        End Function
+
+        Default Public ReadOnly Property Item(ByVal piIndex As Integer) As T
+            Get
+                Return mItems(mKeys(piIndex))
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(ByVal psKey As String) As T
+            Get
+                Return mItems(psKey)
+            End Get
+        End Property
+    End Class
+End Namespace
