@@ -1,0 +1,166 @@
+Imports System.IO
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' A working folder for one test: the shipped INI, the three databases made from the scripts,
+''' and the program folder's ItemJPG and Upload emptied. Modal windows the program opens while a
+''' test runs are answered by its timer: frmMsg is closed (its text kept in Messages), InputBox
+''' gets InputText (Nothing cancels), a file dialog gets FileName.
+''' </summary>
+Friend Class Env
+    Implements IDisposable
+
+    Public Shared ReadOnly Root As String = FindRoot()
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "apitemimg_" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly AppDir As String = Application.StartupPath
+    Public Messages As New List(Of String)
+    Public InputText As String
+    Public FileName As String
+    Private WithEvents mTimer As New Timer With {.Interval = 100}
+    Private mForm As fmAPItemImg
+    Private mAnswered As New HashSet(Of Form)
+
+    Public Sub New(ParamArray pSettings() As String)
+        Directory.CreateDirectory(Folder)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "APItemImg.ini"), Path.Combine(Folder, "APItemImg.ini"))
+        Sqlite("BKSQL.db", "stubs/db/BKSQL.sql")
+        Sqlite("BK35MENU.db", "stubs/db/BK35MENU.sql")
+        Sqlite("MenuExt.db", "src/MenuExt.sql")
+        For ii As Integer = 0 To pSettings.Length - 1 Step 2
+            putIni(Path.Combine(Folder, "APItemImg.ini"), "PARAM", pSettings(ii), pSettings(ii + 1))
+        Next
+        For Each sDir As String In {"ItemJPG", "Upload"}
+            If Directory.Exists(Path.Combine(AppDir, sDir)) Then Directory.Delete(Path.Combine(AppDir, sDir), True)
+        Next
+        Environment.CurrentDirectory = Folder
+        ' Mono's file dialog opens on the Desktop when its initial folder (C:\) is missing.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
+        mTimer.Start()
+    End Sub
+
+    Private Shared Function FindRoot() As String
+        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not Directory.Exists(Path.Combine(sDir, "stubs"))
+            sDir = Path.GetDirectoryName(sDir.TrimEnd("/"c))
+        End While
+        Return sDir
+    End Function
+
+    Public Sub Sqlite(ByVal psFile As String, ByVal psScript As String)
+        Dim oInfo As New ProcessStartInfo("sqlite3", Path.Combine(Folder, psFile)) With {
+            .RedirectStandardInput = True, .UseShellExecute = False}
+        Using oProc As Process = Process.Start(oInfo)
+            oProc.StandardInput.Write(File.ReadAllText(Path.Combine(Root, psScript)))
+            oProc.StandardInput.Close()
+            oProc.WaitForExit()
+        End Using
+    End Sub
+
+    ' Rows of a query on one of the folder's databases, each row's values joined by "|".
+    Public Function Query(ByVal psFile As String, ByVal psSQL As String) As List(Of String)
+        Dim oCnt As New FitsConnection("Data Source=" & Path.Combine(Folder, psFile))
+        Dim oRS As FitsRS = oCnt.Execute(psSQL)
+        Dim oRows As New List(Of String)
+        While Not oRS.EOF
+            oRows.Add(String.Join("|", Enumerable.Range(0, oRS.FieldCount).Select(Function(i) oRS(i))))
+            oRS.MoveNext()
+        End While
+        Return oRows
+    End Function
+
+    ' The program's form, shown (its Load clicks the first type).
+    Public Function Form() As fmAPItemImg
+        mForm = New fmAPItemImg()
+        mForm.Show()
+        Application.DoEvents()
+        Return mForm
+    End Function
+
+    ' Clicks a button of the form; a button on a tab page is reached by selecting its page, and
+    ' one on a page the program keeps hidden (pagItemData) gets its Click raised.
+    Public Shared Sub Click(ByVal pButton As Button)
+        Dim oPage As TabPage = TryCast(pButton.Parent, TabPage)
+        If oPage IsNot Nothing AndAlso oPage.Parent IsNot Nothing Then CType(oPage.Parent, TabControl).SelectedTab = oPage
+        If pButton.CanSelect Then
+            pButton.PerformClick()
+        Else
+            GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pButton, {EventArgs.Empty})
+        End If
+        Application.DoEvents()
+    End Sub
+
+    ' The built program run as a process in the folder, with the sample JPUnicode.txt beside it.
+    Public Function RunApp(ParamArray pArgs() As String) As Process
+        For Each sFile As String In {"APItemImg.exe", "JPUnicode.txt"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, sFile), Path.Combine(Folder, sFile), True)
+        Next
+        ' As the start command does: Mono's runtime under the program's name, so copies find each other.
+        Process.Start("cp", "/usr/bin/mono-sgen " & Path.Combine(Folder, "APItemImg")).WaitForExit()
+        Dim oInfo As New ProcessStartInfo(Path.Combine(Folder, "APItemImg"), "APItemImg.exe " & String.Join(" ", pArgs)) With {
+            .WorkingDirectory = Folder, .UseShellExecute = False}
+        oInfo.EnvironmentVariables("MONO_IOMAP") = "all"
+        Return Process.Start(oInfo)
+    End Function
+
+    ' Waits for a line of the program's log that holds psText.
+    Public Function WaitLog(ByVal psText As String, Optional ByVal piSeconds As Integer = 30) As Boolean
+        Dim dEnd As Date = Now.AddSeconds(piSeconds)
+        Dim sLog As String = Path.Combine(Folder, "APItemImg.log")
+        While Now < dEnd
+            If File.Exists(sLog) AndAlso File.ReadAllText(sLog).Contains(psText) Then Return True
+            Threading.Thread.Sleep(200)
+        End While
+        Return False
+    End Function
+
+    ' Clicks the visible window of another process whose name (a control's text) is psName.
+    Public Shared Sub ClickWindow(ByVal psName As String)
+        Dim sScript As String = "for w in $(xdotool search --onlyvisible --name .); do " &
+            "[ ""$(xdotool getwindowname $w)"" = """ & psName & """ ] && xdotool mousemove --window $w 5 5 click 1 && break; done"
+        Process.Start(New ProcessStartInfo("bash", "-c '" & sScript & "'") With {.UseShellExecute = False}).WaitForExit()
+    End Sub
+
+    Public Shared Function Types(ByVal f As fmAPItemImg) As List(Of Button)
+        Return f.plMenuType.Controls.Cast(Of Button).ToList()
+    End Function
+
+    Public Shared Function Items(ByVal f As fmAPItemImg) As List(Of Button)
+        Return f.plMenuItem.Controls.Cast(Of Button).ToList()
+    End Function
+
+    ' Clicks are queued (BeginInvoke): a window opened by a click inside a Tick would get no Tick.
+    Private Sub mTimer_Tick(sender As Object, e As EventArgs) Handles mTimer.Tick
+        For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If oForm Is mForm OrElse Not oForm.Visible OrElse mAnswered.Contains(oForm) Then Continue For
+            Dim oButtons = All(oForm).OfType(Of Button)().ToList()
+            Dim oAnswer As Button = oButtons.FirstOrDefault(Function(b) {"OK", "Open"}.Contains(b.Text.Replace("&", "")))
+            If oAnswer Is Nothing OrElse Not oAnswer.CanSelect Then Continue For
+            mAnswered.Add(oForm)
+            If TypeOf oForm Is Fits.Dialogs.frmMsg Then
+                Messages.Add(oForm.Controls(0).Text)
+            ElseIf oAnswer.Text = "Open" Then
+                All(oForm).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
+            ElseIf InputText Is Nothing Then
+                oAnswer = oButtons.First(Function(b) b.Text.Replace("&", "") = "Cancel")
+            Else
+                All(oForm).OfType(Of TextBox)().First().Text = InputText
+            End If
+            oForm.BeginInvoke(New Action(AddressOf oAnswer.PerformClick))
+        Next
+    End Sub
+
+    Private Shared Function All(ByVal pControl As Control) As IEnumerable(Of Control)
+        Return pControl.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(All(c)))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mTimer.Stop()
+        If mForm IsNot Nothing Then mForm.Dispose()
+        Environment.CurrentDirectory = AppDir
+        Try
+            Directory.Delete(Folder, True)
+        Catch
+        End Try
+    End Sub
+End Class
