@@ -27,9 +27,15 @@ Namespace Global.Fits.Base
 
         ' The value of psKey in [psSection] of psFile; "" when absent.
         Public Function getIni(ByVal psFile As String, ByVal psSection As String, ByVal psKey As String) As String
-            If Not File.Exists(psFile) Then Return ""
+            ' No File.Exists check: under MONO_IOMAP it misses a drive path (C:\...) that reading finds.
+            Dim sLines() As String
+            Try
+                sLines = File.ReadAllLines(psFile)
+            Catch ex As IOException
+                Return ""
+            End Try
             Dim sSection As String = ""
-            For Each sLine As String In File.ReadAllLines(psFile)
+            For Each sLine As String In sLines
                 sLine = sLine.Trim()
                 If sLine.StartsWith("[") AndAlso sLine.EndsWith("]") Then
                     sSection = sLine.Substring(1, sLine.Length - 2).Trim()

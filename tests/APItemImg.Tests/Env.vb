@@ -57,6 +57,12 @@ Friend Class Env
         End Using
     End Sub
 
+    ' The POS's own settings file C:\BK35\DAT\AP7.ini: under MONO_IOMAP, C:/BK35/DAT/AP7.ini in the folder.
+    Public Sub WriteAP7(ByVal psLine As String)
+        Directory.CreateDirectory(Path.Combine(Folder, "C:", "BK35", "DAT"))
+        File.WriteAllText(Path.Combine(Folder, "C:", "BK35", "DAT", "AP7.ini"), "[PARAM]" & vbLf & psLine & vbLf)
+    End Sub
+
     ' Rows of a query on one of the folder's databases, each row's values joined by "|".
     Public Function Query(ByVal psFile As String, ByVal psSQL As String) As List(Of String)
         Dim oCnt As New FitsConnection("Data Source=" & Path.Combine(Folder, psFile))
@@ -79,13 +85,13 @@ Friend Class Env
 
     ' Clicks a button of the form; a button on a tab page is reached by selecting its page, and
     ' one on a page the program keeps hidden (pagItemData) gets its Click raised.
-    Public Shared Sub Click(ByVal pButton As Button)
-        Dim oPage As TabPage = TryCast(pButton.Parent, TabPage)
+    Public Shared Sub Click(ByVal pControl As Control)
+        Dim oPage As TabPage = TryCast(pControl.Parent, TabPage)
         If oPage IsNot Nothing AndAlso oPage.Parent IsNot Nothing Then CType(oPage.Parent, TabControl).SelectedTab = oPage
-        If pButton.CanSelect Then
-            pButton.PerformClick()
+        If TypeOf pControl Is Button AndAlso pControl.CanSelect Then
+            CType(pControl, Button).PerformClick()
         Else
-            GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pButton, {EventArgs.Empty})
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pControl, {EventArgs.Empty})
         End If
         Application.DoEvents()
     End Sub
@@ -120,6 +126,12 @@ Friend Class Env
             "[ ""$(xdotool getwindowname $w)"" = """ & psName & """ ] && xdotool mousemove --window $w 5 5 click 1 && break; done"
         Process.Start(New ProcessStartInfo("bash", "-c '" & sScript & "'") With {.UseShellExecute = False}).WaitForExit()
     End Sub
+
+    ' The rows of an exported JSON file, each a field-to-value map.
+    Public Shared Function Json(ByVal psFile As String) As List(Of Dictionary(Of String, Object))
+        Dim oRows As Object() = New Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(File.ReadAllText(psFile))
+        Return oRows.Cast(Of Dictionary(Of String, Object)).ToList()
+    End Function
 
     Public Shared Function Types(ByVal f As fmAPItemImg) As List(Of Button)
         Return f.plMenuType.Controls.Cast(Of Button).ToList()
