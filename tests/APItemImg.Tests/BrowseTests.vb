@@ -112,10 +112,7 @@ Public Class BrowseTests
     <Fact>
     Public Sub ItemClickShowsDataCaptionsPhotoAndItemExt()
         Using oEnv As New Env()
-            Directory.CreateDirectory(Path.Combine(oEnv.AppDir, "ItemJPG"))
-            Using oBmp As New Bitmap(20, 10)
-                oBmp.Save(Path.Combine(oEnv.AppDir, "ItemJPG", "001_00001.jpg"), Imaging.ImageFormat.Jpeg)
-            End Using
+            Env.SaveJpeg(Path.Combine(oEnv.AppDir, "ItemJPG", "001_00001.jpg"), 20, 10)
             Dim f = oEnv.Form()
             Env.Click(Env.Items(f)(0))
             Assert.Equal({"001_00001", "雞肉串燒", "120", "小份", "大份", "炭火慢烤的雞肉串", "雞肉串"},

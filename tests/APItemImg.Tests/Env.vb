@@ -133,6 +133,13 @@ Friend Class Env
         Return oRows.Cast(Of Dictionary(Of String, Object)).ToList()
     End Function
 
+    Public Shared Sub SaveJpeg(ByVal psFile As String, ByVal piWidth As Integer, ByVal piHeight As Integer)
+        Directory.CreateDirectory(Path.GetDirectoryName(psFile))
+        Using oBmp As New Bitmap(piWidth, piHeight)
+            oBmp.Save(psFile, Imaging.ImageFormat.Jpeg)
+        End Using
+    End Sub
+
     Public Shared Function Types(ByVal f As fmAPItemImg) As List(Of Button)
         Return f.plMenuType.Controls.Cast(Of Button).ToList()
     End Function

@@ -2,11 +2,8 @@ Imports System.IO
 
 Public Class ImageTests
     Private Shared Function Photo(ByVal oEnv As Env, ByVal piWidth As Integer) As String
-        Dim sFile As String = Path.Combine(oEnv.Folder, "photo.jpg")
-        Using oBmp As New Bitmap(piWidth, piWidth \ 2)
-            oBmp.Save(sFile, Imaging.ImageFormat.Jpeg)
-        End Using
-        Return sFile
+        Env.SaveJpeg(Path.Combine(oEnv.Folder, "photo.jpg"), piWidth, piWidth \ 2)
+        Return Path.Combine(oEnv.Folder, "photo.jpg")
     End Function
 
     <Fact>
