@@ -176,4 +176,109 @@ ErrHandler:
         ' As initForm sets it: the JSON export button is offered only when no FTP host is set.
         cmdGenMenuJSON.Visible = (txtFTPHost.Text = "")
     End Sub
+    ''' <summary>
+    ''' Sends one file to ftp://psHost/FTPUpDir/psName with the FTP login; the host may carry a port.
+    ''' A failure raises CommException with the reason.
+    ''' </summary>
+    Private Sub FTPUpload(ByVal psHost As String, ByVal psFile As String, ByVal psName As String)
+        Dim vUri As String = "ftp://" & psHost & "/"
+        If txtFTPUpDir.Text <> "" Then
+            vUri = vUri & txtFTPUpDir.Text.Trim("/"c) & "/"
+        End If
+        Try
+            Dim vRequest As Net.FtpWebRequest = CType(Net.WebRequest.Create(vUri & psName), Net.FtpWebRequest)
+            vRequest.Method = Net.WebRequestMethods.Ftp.UploadFile
+            vRequest.Credentials = New Net.NetworkCredential(txtFTPLoginID.Text, txtFTPLoginPWD.Text)
+            vRequest.UseBinary = True
+            Dim vBytes() As Byte = IO.File.ReadAllBytes(psFile)
+            Using vStream As IO.Stream = vRequest.GetRequestStream()
+                vStream.Write(vBytes, 0, vBytes.Length)
+            End Using
+            vRequest.GetResponse().Close()
+        Catch ex As Net.WebException
+            Dim vResponse As Net.FtpWebResponse = TryCast(ex.Response, Net.FtpWebResponse)
+            Throw New CommException(psHost & ": " & If(vResponse Is Nothing, ex.Message, vResponse.StatusDescription))
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sends the files of psDir (but the .BAK backups) to each host; returns how many were sent.
+    ''' </summary>
+    Private Function FTPSendDir(ByVal psDir As String, ByVal pHosts As List(Of String)) As Integer
+        Dim vCount As Integer = 0
+        For Each vHost As String In pHosts
+            For Each vFile As String In IO.Directory.GetFiles(psDir)
+                Dim vName As String = Mid(vFile, InStrRev(Replace(vFile, "\", "/"), "/") + 1)
+                If Not vName.EndsWith(".BAK", StringComparison.OrdinalIgnoreCase) Then
+                    FTPUpload(vHost, vFile, vName)
+                    vCount += 1
+                End If
+            Next
+        Next
+        Return vCount
+    End Function
+
+    Private Sub cmdSendFTP_Click(sender As Object, e As EventArgs) Handles cmdSendFTP.Click
+        If txtFTPHost.Text = "" Then
+            frmMsg.ShowMsg(_T("請先設定FTP主機", ""), "", False)
+            Exit Sub
+        End If
+        Try
+            Call MPO_JSONMenuGen(msUploadDir)
+            Dim vCount As Integer = FTPSendDir(msUploadDir, New List(Of String) From {txtFTPHost.Text})
+            lblMsg.Text = _T("已上傳檔案數:", "") & vCount
+        Catch ex As CommException
+            frmMsg.ShowMsg(_T("FTP傳送失敗:", "") & ex.Message, "", False)
+        End Try
+    End Sub
+
+    Private Sub cmdSendImg_Click(sender As Object, e As EventArgs) Handles cmdSendImg.Click
+        ' The photos go to the FTP host, and to the AVM ordering machine when ticked.
+        Dim vHosts As New List(Of String)
+        If txtFTPHost.Text <> "" Then
+            vHosts.Add(txtFTPHost.Text)
+        End If
+        If chkSendToAVM.Checked And msAVMIP <> "" Then
+            vHosts.Add(msAVMIP)
+        End If
+        If vHosts.Count = 0 Then
+            frmMsg.ShowMsg(_T("請先設定FTP主機", ""), "", False)
+            Exit Sub
+        End If
+        Try
+            Dim vCount As Integer = FTPSendDir(msItemJPGDir, vHosts)
+            lblMsg.Text = _T("已上傳圖檔數:", "") & vCount
+        Catch ex As CommException
+            frmMsg.ShowMsg(_T("FTP傳送失敗:", "") & ex.Message, "", False)
+        End Try
+    End Sub
+
+    Private Sub cmdUpdateProg_Click(sender As Object, e As EventArgs) Handles cmdUpdateProg.Click
+        On Error GoTo ErrHandler
+        ' New versions are put in the folder named by UpdatePath; the dates compare as text.
+        Dim vUpdatePath As String = getIni("UpdatePath")
+        If vUpdatePath = "" Then
+            frmMsg.ShowMsg(_T("未設定更新路徑:UpdatePath", ""), "", False)
+            Exit Sub
+        End If
+        Dim vNewFile As String = IO.Path.Combine(vUpdatePath, App.EXEName & ".exe")
+        If Not FileExists(vNewFile) Then
+            frmMsg.ShowMsg(_T("找不到更新檔:", "") & vNewFile, "", False)
+            Exit Sub
+        End If
+        If Format(FileDateTime(vNewFile), "yyyy-MM-dd HH:mm:ss") <= App.UpdateDate Then
+            frmMsg.ShowMsg(_T("已是最新版本", ""), "", False)
+            Exit Sub
+        End If
+        Dim vExe As String = IO.Path.Combine(App.Path, App.EXEName & ".exe")
+        If FileExists(vExe & ".BAK") Then
+            Kill(vExe & ".BAK")
+        End If
+        Rename(vExe, vExe & ".BAK")
+        FileCopy(vNewFile, vExe)
+        frmMsg.ShowMsg(_T("程式已更新, 請重新啟動", ""), "", False)
+        End
+ErrHandler:
+        ErrorProc("cmdUpdateProg_Click")
+    End Sub
 End Class

@@ -20,6 +20,7 @@ Friend Class Env
     Private WithEvents mTimer As New Timer With {.Interval = 100}
     Private mForm As fmAPItemImg
     Private mAnswered As New HashSet(Of Form)
+    Private mServers As New List(Of Process)
 
     Public Sub New(ParamArray pSettings() As String)
         Directory.CreateDirectory(Folder)
@@ -62,6 +63,27 @@ Friend Class Env
         Directory.CreateDirectory(Path.Combine(Folder, "C:", "BK35", "DAT"))
         File.WriteAllText(Path.Combine(Folder, "C:", "BK35", "DAT", "AP7.ini"), "[PARAM]" & vbLf & psLine & vbLf)
     End Sub
+
+    ' A local FTP server (pyftpdlib) on a free port, user "menu" with password "pw", serving psDir.
+    Public Function StartFtp(ByVal psDir As String) As String
+        Directory.CreateDirectory(psDir)
+        Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oListener.Start()
+        Dim iPort As Integer = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
+        oListener.Stop()
+        mServers.Add(Process.Start(New ProcessStartInfo("/usr/bin/python3",
+            "-m pyftpdlib -i 127.0.0.1 -p " & iPort & " -u menu -P pw -w -d " & psDir) With {.UseShellExecute = False}))
+        For ii As Integer = 1 To 100
+            Try
+                Using oClient As New Net.Sockets.TcpClient("127.0.0.1", iPort)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return "127.0.0.1:" & iPort
+    End Function
 
     ' Rows of a query on one of the folder's databases, each row's values joined by "|".
     Public Function Query(ByVal psFile As String, ByVal psSQL As String) As List(Of String)
@@ -120,10 +142,10 @@ Friend Class Env
         Return False
     End Function
 
-    ' Clicks the visible window of another process whose name (a control's text) is psName.
+    ' Clicks the visible window of another process whose name (a control's text) is psName, once it shows.
     Public Shared Sub ClickWindow(ByVal psName As String)
-        Dim sScript As String = "for w in $(xdotool search --onlyvisible --name .); do " &
-            "[ ""$(xdotool getwindowname $w)"" = """ & psName & """ ] && xdotool mousemove --window $w 5 5 click 1 && break; done"
+        Dim sScript As String = "for i in $(seq 50); do for w in $(xdotool search --onlyvisible --name .); do " &
+            "[ ""$(xdotool getwindowname $w)"" = """ & psName & """ ] && xdotool mousemove --window $w 5 5 click 1 && exit; done; sleep 0.2; done"
         Process.Start(New ProcessStartInfo("bash", "-c '" & sScript & "'") With {.UseShellExecute = False}).WaitForExit()
     End Sub
 
@@ -175,6 +197,7 @@ Friend Class Env
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mTimer.Stop()
+        mServers.ForEach(Sub(p) p.Kill())
         If mForm IsNot Nothing Then mForm.Dispose()
         Environment.CurrentDirectory = AppDir
         Try
