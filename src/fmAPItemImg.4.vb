@@ -9,24 +9,26 @@ Partial Public Class fmAPItemImg
         vMenuExt.genJSONFile(psPath, txtHttpImgDir.Text)
     End Sub
 
-    Private Sub cmdGenMenuJSON_Click(sender As Object, e As EventArgs) Handles cmdGenMenuJSON.Click
+    ''' <summary>
+    ''' The export into psPath, then the message that names the folder.
+    ''' </summary>
+    Private Sub GenMenuJSON(ByVal psPath As String)
         On Error GoTo ErrHandler
-        Call MPO_JSONMenuGen(msUploadDir)
-        frmMsg.ShowMsg(_T("手機點餐MENU檔轉出:" & msUploadDir, ""), "", False)
+        Call MPO_JSONMenuGen(psPath)
+        frmMsg.ShowMsg(_T("手機點餐MENU檔轉出:" & psPath, ""), "", False)
         Exit Sub
 ErrHandler:
-        ErrorProc("cmdGenMenuJSON_Click")
+        ErrorProc("GenMenuJSON")
         Resume Next
     End Sub
 
+    Private Sub cmdGenMenuJSON_Click(sender As Object, e As EventArgs) Handles cmdGenMenuJSON.Click
+        GenMenuJSON(msUploadDir)
+    End Sub
+
+    ' Shown in AVM mode: the export goes to the AVM machine's folder.
     Private Sub cmdGenJSON_Click(sender As Object, e As EventArgs) Handles cmdGenJSON.Click
-        On Error GoTo ErrHandler
-        Call MPO_JSONMenuGen(msAVMJSONPath)
-        frmMsg.ShowMsg(_T("手機點餐MENU檔轉出:" & msAVMJSONPath, ""), "", False)
-        Exit Sub
-ErrHandler:
-        ErrorProc("cmdGenJSON_Click")
-        Resume Next
+        GenMenuJSON(msAVMJSONPath)
     End Sub
 
     ''' <summary>

@@ -1,5 +1,7 @@
 ' Stand-in for the maker's shared framework (Fits.Base): globals, INI reader and writer, log,
 ' error reporting, string, colour and image helpers, and FitsCollection.
+' DecryptPWD decodes this stand-in's own password encoding: each character's code raised by 3,
+' the whole reversed ("1234" is stored as "7654").
 Imports System.IO
 
 Namespace Global.Fits.Base
@@ -160,8 +162,7 @@ Namespace Global.Fits.Base
             Return pDefault
         End Function
 
-        ' Stored passwords of 4 characters or more are kept in this stand-in's own encoding:
-        ' each character's code raised by 3, the whole reversed ("1234" is stored as "7654").
+        ' A stored password of 4 characters or more, decoded (encoding at the top of this file).
         Public Function DecryptPWD(ByVal psText As String) As String
             Dim sb As New Text.StringBuilder
             For ii As Integer = psText.Length - 1 To 0 Step -1
