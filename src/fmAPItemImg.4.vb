@@ -231,6 +231,8 @@ ErrHandler:
             lblMsg.Text = _T("已上傳檔案數:", "") & vCount
         Catch ex As CommException
             frmMsg.ShowMsg(_T("FTP傳送失敗:", "") & ex.Message, "", False)
+        Catch ex As Exception
+            ErrorProc("cmdSendFTP_Click")
         End Try
     End Sub
 
@@ -252,6 +254,8 @@ ErrHandler:
             lblMsg.Text = _T("已上傳圖檔數:", "") & vCount
         Catch ex As CommException
             frmMsg.ShowMsg(_T("FTP傳送失敗:", "") & ex.Message, "", False)
+        Catch ex As Exception
+            ErrorProc("cmdSendImg_Click")
         End Try
     End Sub
 
