@@ -210,7 +210,7 @@ ErrHandler:
         Dim vCount As Integer = 0
         For Each vHost As String In pHosts
             For Each vFile As String In IO.Directory.GetFiles(psDir)
-                Dim vName As String = Mid(vFile, InStrRev(Replace(vFile, "\", "/"), "/") + 1)
+                Dim vName As String = IO.Path.GetFileName(Replace(vFile, "\", "/"))
                 If Not vName.EndsWith(".BAK", StringComparison.OrdinalIgnoreCase) Then
                     FTPUpload(vHost, vFile, vName)
                     vCount += 1

@@ -36,48 +36,58 @@ Namespace Global.Fits.Base
             Catch ex As IOException
                 Return ""
             End Try
-            Dim sSection As String = ""
+            Dim bInSection As Boolean = False
             For Each sLine As String In sLines
-                sLine = sLine.Trim()
-                If sLine.StartsWith("[") AndAlso sLine.EndsWith("]") Then
-                    sSection = sLine.Substring(1, sLine.Length - 2).Trim()
-                ElseIf sSection.Equals(psSection, StringComparison.OrdinalIgnoreCase) AndAlso sLine.Contains("=") Then
-                    Dim ix As Integer = sLine.IndexOf("="c)
-                    If sLine.Substring(0, ix).Trim().Equals(psKey, StringComparison.OrdinalIgnoreCase) Then
-                        Return sLine.Substring(ix + 1).Trim()
-                    End If
+                Dim sSection As String = IniSection(sLine)
+                If sSection IsNot Nothing Then
+                    bInSection = sSection.Equals(psSection, StringComparison.OrdinalIgnoreCase)
+                ElseIf bInSection AndAlso IsIniKey(sLine, psKey) Then
+                    Return sLine.Substring(sLine.IndexOf("="c) + 1).Trim()
                 End If
             Next
             Return ""
         End Function
 
-        ' Writes psKey=psValue into [psSection] of psFile, keeping the file's other lines.
+        ' Writes psKey=psValue into [psSection] of psFile, keeping the file's other lines: in place of
+        ' the key's line, else after the section's last line, else in a new section at the end.
         Public Sub putIni(ByVal psFile As String, ByVal psSection As String, ByVal psKey As String, ByVal psValue As String)
             Dim oLines As New List(Of String)
             If File.Exists(psFile) Then oLines.AddRange(File.ReadAllLines(psFile))
-            Dim sSection As String = ""
-            Dim ixSectionEnd As Integer = -1
+            Dim bInSection As Boolean = False
+            Dim ixInsert As Integer = -1
             For ii As Integer = 0 To oLines.Count - 1
-                Dim sLine As String = oLines(ii).Trim()
-                If sLine.StartsWith("[") AndAlso sLine.EndsWith("]") Then
-                    sSection = sLine.Substring(1, sLine.Length - 2).Trim()
-                ElseIf sSection.Equals(psSection, StringComparison.OrdinalIgnoreCase) Then
-                    If sLine <> "" Then ixSectionEnd = ii
-                    If sLine.Contains("=") AndAlso sLine.Substring(0, sLine.IndexOf("="c)).Trim().Equals(psKey, StringComparison.OrdinalIgnoreCase) Then
-                        oLines(ii) = psKey & "=" & psValue
-                        File.WriteAllLines(psFile, oLines)
-                        Return
-                    End If
+                Dim sSection As String = IniSection(oLines(ii))
+                If sSection IsNot Nothing Then
+                    bInSection = sSection.Equals(psSection, StringComparison.OrdinalIgnoreCase)
+                    If bInSection Then ixInsert = ii + 1
+                ElseIf bInSection AndAlso IsIniKey(oLines(ii), psKey) Then
+                    oLines(ii) = psKey & "=" & psValue
+                    File.WriteAllLines(psFile, oLines)
+                    Return
+                ElseIf bInSection AndAlso oLines(ii).Trim() <> "" Then
+                    ixInsert = ii + 1
                 End If
-                If sSection.Equals(psSection, StringComparison.OrdinalIgnoreCase) AndAlso ixSectionEnd < 0 Then ixSectionEnd = ii
             Next
-            If ixSectionEnd < 0 Then
+            If ixInsert < 0 Then
                 oLines.Add("[" & psSection & "]")
-                ixSectionEnd = oLines.Count - 1
+                ixInsert = oLines.Count
             End If
-            oLines.Insert(ixSectionEnd + 1, psKey & "=" & psValue)
+            oLines.Insert(ixInsert, psKey & "=" & psValue)
             File.WriteAllLines(psFile, oLines)
         End Sub
+
+        ' The name of a "[section]" line, else Nothing.
+        Private Function IniSection(ByVal psLine As String) As String
+            psLine = psLine.Trim()
+            If psLine.StartsWith("[") AndAlso psLine.EndsWith("]") Then Return psLine.Substring(1, psLine.Length - 2).Trim()
+            Return Nothing
+        End Function
+
+        ' True when psLine is "psKey=...".
+        Private Function IsIniKey(ByVal psLine As String, ByVal psKey As String) As Boolean
+            Dim ix As Integer = psLine.IndexOf("="c)
+            Return ix > 0 AndAlso psLine.Substring(0, ix).Trim().Equals(psKey, StringComparison.OrdinalIgnoreCase)
+        End Function
 
         ' A dated line appended to the program's log file.
         Public Sub WriteLog(ByVal psMsg As String)
