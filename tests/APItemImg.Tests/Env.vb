@@ -6,7 +6,8 @@ Imports System.IO
 ''' A working folder for one test: the shipped INI, the three databases made from the scripts,
 ''' and the program folder's ItemJPG and Upload emptied. Modal windows the program opens while a
 ''' test runs are answered by its timer: frmMsg is closed (its text kept in Messages), InputBox
-''' gets InputText (Nothing cancels), a file dialog gets FileName.
+''' gets InputText (Nothing cancels), a file dialog gets FileName. A window still open 10 s after
+''' it showed (one the timer can't answer, or that its answer left open) is closed, and the test fails.
 ''' </summary>
 Friend Class Env
     Implements IDisposable
@@ -20,6 +21,8 @@ Friend Class Env
     Private WithEvents mTimer As New Timer With {.Interval = 100}
     Private mForm As fmAPItemImg
     Private mAnswered As New HashSet(Of Form)
+    Private mShown As New Dictionary(Of Form, Date)
+    Private mStuck As New List(Of String)
     Private mServers As New List(Of Process)
 
     Public Sub New(ParamArray pSettings() As String)
@@ -173,7 +176,14 @@ Friend Class Env
     ' Clicks are queued (BeginInvoke): a window opened by a click inside a Tick would get no Tick.
     Private Sub mTimer_Tick(sender As Object, e As EventArgs) Handles mTimer.Tick
         For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If oForm Is mForm OrElse Not oForm.Visible OrElse mAnswered.Contains(oForm) Then Continue For
+            If oForm Is mForm OrElse Not oForm.Visible Then Continue For
+            If Not mShown.ContainsKey(oForm) Then mShown(oForm) = Now
+            If Now > mShown(oForm).AddSeconds(10) Then
+                mStuck.Add(oForm.Text)
+                mShown(oForm) = Date.MaxValue.AddSeconds(-10)
+                oForm.BeginInvoke(New Action(AddressOf oForm.Close))
+            End If
+            If mAnswered.Contains(oForm) Then Continue For
             Dim oButtons = All(oForm).OfType(Of Button)().ToList()
             Dim oAnswer As Button = oButtons.FirstOrDefault(Function(b) {"OK", "Open"}.Contains(b.Text.Replace("&", "")))
             If oAnswer Is Nothing OrElse Not oAnswer.CanSelect Then Continue For
@@ -204,5 +214,6 @@ Friend Class Env
             Directory.Delete(Folder, True)
         Catch
         End Try
+        Assert.True(mStuck.Count = 0, "Windows the harness could not answer: " & String.Join(", ", mStuck))
     End Sub
 End Class

@@ -1,9 +1,13 @@
 Imports System.IO
 
 Public Class ImageTests
+    ' The photo lies in a folder of its own: Mono's file dialog makes thumbnails of the pictures in
+    ' the folder it opens on (the working folder, as C:\ is missing) on a thread that waits for the
+    ' dialog, and the dialog, answered while that thread runs, waits for the thread: both hang.
     Private Shared Function Photo(ByVal oEnv As Env, ByVal piWidth As Integer) As String
-        Env.SaveJpeg(Path.Combine(oEnv.Folder, "photo.jpg"), piWidth, piWidth \ 2)
-        Return Path.Combine(oEnv.Folder, "photo.jpg")
+        Dim sFile As String = Path.Combine(oEnv.Folder, "photos", "photo.jpg")
+        Env.SaveJpeg(sFile, piWidth, piWidth \ 2)
+        Return sFile
     End Function
 
     <Fact>
