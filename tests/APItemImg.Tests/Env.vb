@@ -209,6 +209,9 @@ Friend Class Env
         mTimer.Stop()
         mServers.ForEach(Sub(p) p.Kill())
         If mForm IsNot Nothing Then mForm.Dispose()
+        ' Mono takes the form off the screen when it next handles its messages: a program run next
+        ' as a process must not find this form's buttons over its own.
+        Application.DoEvents()
         Environment.CurrentDirectory = AppDir
         Try
             Directory.Delete(Folder, True)
