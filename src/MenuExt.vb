@@ -314,7 +314,7 @@ L1:
                             oRS = mfcMenuExt.Execute(lsSQL)
                             If Not oRS.EOF Then
                                 lsRemark = oRS("ItemDscp") & ""
-                                liNoMPO = CInt(oRS("NoMPO") & "")
+                                liNoMPO = ValFS(oRS("NoMPO") & "")
                                 If liNoMPO > 0 Then
                                     GoTo L1
                                 End If
@@ -392,6 +392,8 @@ L3:
 						Else
 							lsValue = lsValue
 						End If
+						' Published as the password's SHA-256 (lower-case hex, as PHP's hash('sha256', ...)), never as plain text.
+						lsValue = BitConverter.ToString(Security.Cryptography.SHA256.Create().ComputeHash(System.Text.Encoding.UTF8.GetBytes(lsValue))).Replace("-", "").ToLower()
 				End Select
 				lsTmp = lsTmp & FitsDB.QuotJSON(pRST.FieldName(ii)) & ":" & FitsDB.QuotJSON(lsValue)
 			Next

@@ -11,6 +11,8 @@ Public Class ExportTests
             Dim f = oEnv.Form()
             oEnv.Query("MenuExt.db", "update ItemExt set ItemDscpENG = 'Grill', ItemDscpJP = 'グリル' where ItemCode = 'TYPENO_1'")
             oEnv.Query("MenuExt.db", "update ItemExt set ItemNameENG = 'Chicken skewer', ItemDscpJP = '焼き鳥' where ItemCode = '001_00001'")
+            oEnv.Query("BKSQL.db", "update MENUITEM set ItemCode = '003_00001' where ItemName = '布丁'")
+            oEnv.Query("MenuExt.db", "insert into ItemExt (ItemCode, NoMPO) values ('003_00001', NULL)")
             Assert.True(f.cmdGenMenuJSON.Visible)
             Env.Click(f.cmdGenMenuJSON)
             Dim sUpload As String = Path.Combine(oEnv.AppDir, "Upload")
@@ -21,6 +23,7 @@ Public Class ExportTests
             Assert.Equal({"燒烤", "Grill", "グリル", "小份"}, {oTypes(0)("TypeName"), oTypes(0)("TypeNameENG"), oTypes(0)("TypeNameJP"), oTypes(0)("Price1Cap")})
             Dim oItems = Env.Json(Path.Combine(sUpload, "MenuItem.php"))
             Assert.DoesNotContain("001_00002", Field(oItems, "ItemCode"))
+            Assert.Contains("003_00001", Field(oItems, "ItemCode"))
             Assert.DoesNotContain("950", Field(oItems, "ItemNo"))
             Assert.Equal({"雞肉串燒", "http://localhost/menu/img/001_00001.jpg", "炭火慢烤的雞肉串", "Chicken skewer", "焼き鳥"},
                          {oItems(0)("ItemName"), oItems(0)("ImgFile"), oItems(0)("Remark"), oItems(0)("ItemNameENG"), oItems(0)("ItemDscpJP")})
@@ -28,7 +31,10 @@ Public Class ExportTests
             Assert.Equal(3, Env.Json(Path.Combine(sUpload, "MenuNote.php")).Count)
             Assert.Equal({"A1桌", "A2桌", "包廂"}, Field(Env.Json(Path.Combine(sUpload, "TblInfo.php")), "TblName"))
             Assert.Equal({"Cash", "Credit card"}, Field(Env.Json(Path.Combine(sUpload, "xxCode.php")), "DscpE"))
-            Assert.Equal({"1234", "abcd", "99"}, Field(Env.Json(Path.Combine(sUpload, "ID_USER.php")), "UserPwd"))
+            Assert.Equal({"03ac674216f3e15c761ee1a5e255f067953623c8b388b4459e13f978d7c846f4",
+                          "88d4266fd4e6338d13b845fcf289579d209c897823b9217da3e161936f031589",
+                          "8c1f1046219ddd216a023f792356ddf127fce372a72ec9b4cdac989ee5b0b455"},
+                         Field(Env.Json(Path.Combine(sUpload, "ID_USER.php")), "UserPwd"))
 
             File.WriteAllText(Path.Combine(sUpload, "MenuType.php"), "old")
             Env.Click(f.cmdGenMenuJSON)
