@@ -21,9 +21,10 @@ Partial Public Class fmAPItemImg
         Dim vText As Object = vButton.Text
         Dim vBackColor As Color = vButton.BackColor
         Dim vRNo As Integer
-        ' The next-page type button first pages the type buttons using its own tag.
+        ' The next-page type button only pages the type buttons, using its own tag.
         If vText = _T("下一頁", "") Then
             DispMENUTYPE(vTag)
+            Exit Sub
         End If
         If vTag = "" Then
         Else

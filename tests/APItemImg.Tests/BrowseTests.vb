@@ -60,6 +60,8 @@ Public Class BrowseTests
             Env.Click(oTypes(29))
             Assert.Equal({"類別30", "類別40", "-", "下一頁"}, Texts({oTypes(0), oTypes(10), oTypes(11), oTypes(29)}))
             Assert.Equal("0", oTypes(29).Tag)
+            Assert.Equal({"燒烤", "雞肉串燒"}, {f.lblTypeName.Text, Env.Items(f)(0).Text})
+            Assert.Equal({"TYPENO_1"}, oEnv.Query("MenuExt.db", "select ItemCode from ItemExt where ItemCode like 'TYPENO%'").ToArray())
         End Using
     End Sub
 
