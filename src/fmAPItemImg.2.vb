@@ -47,6 +47,7 @@ Partial Public Class fmAPItemImg
         sr.Close()
 Err_Exit:
         On Error Resume Next
+        sr.Close()
         Return
 Err_Proc:
         ErrorProc("InitJPCode")
@@ -319,6 +320,7 @@ Err_Proc:
                 sMsg = "更新ItemExt: 欄位已存在:(ItemNameENG)"
             End If
             WriteLog(sMsg)
+            Err.Clear()
 
             sSQL = "ALTER TABLE ItemExt ADD COLUMN ItemNameJP TEXT(50) NULL "
             mfcMenuExt.Execute(sSQL, 0)
@@ -328,6 +330,7 @@ Err_Proc:
                 sMsg = "更新ItemExt: 欄位已存在:(ItemNameJP)"
             End If
             WriteLog(sMsg)
+            Err.Clear()
 
             sSQL = "ALTER TABLE ItemExt ADD COLUMN ItemDscpENG TEXT(200) NULL "
             mfcMenuExt.Execute(sSQL, 0)
@@ -337,6 +340,7 @@ Err_Proc:
                 sMsg = "更新ItemExt: 欄位已存在:(ItemDscpENG)"
             End If
             WriteLog(sMsg)
+            Err.Clear()
 
             sSQL = "ALTER TABLE ItemExt ADD COLUMN ItemDscpJP TEXT(200) NULL "
             mfcMenuExt.Execute(sSQL, 0)
@@ -497,9 +501,11 @@ Err_Proc:
             oButton.Visible = True
             sRemark = rs("Remark")
             ' A Remark starting with "&H" is treated as a button colour, with Cyan passed as the
-            ' fallback.
+            ' fallback; other types get the type buttons' own yellow back.
             If (LeftFS(sRemark, 2) = "&H") Then
                 oButton.BackColor = TranlateColor(sRemark, Color.Cyan, True)
+            Else
+                oButton.BackColor = Color.Yellow
             End If
             rs.MoveNext()
         End While

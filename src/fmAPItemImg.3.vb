@@ -320,6 +320,7 @@ ErrHandler:
             txtPrice3.Visible = True
             lblPrice3.Text = vType.Price3Cap
         End If
+        picImage.Image = Nothing
         If DirExists(msItemJPGDir) Then
             Dim vFile As String
             If txtItemCodeMPO.Text <> "" Then
@@ -544,6 +545,7 @@ ErrHandler:
             txtPrice3.Visible = True
             lblPrice3.Text = vType.Price3Cap
         End If
+        picImage.Image = Nothing
         If DirExists(msItemJPGDir) Then
             Dim vFile As String
             If txtItemCodeMPO.Text <> "" Then
@@ -588,6 +590,7 @@ ErrHandler:
             Dim vFromFile As String = vOpenFileDialog.FileName
             Dim vImage As Image
             vImage = LoadImageFromFile(vFromFile)
+            If picImage.Image IsNot Nothing Then picImage.Image.Dispose()
             picImage.Image = vImage
             Dim vFormat As Imaging.ImageFormat = vImage.RawFormat
             Dim vWidth As Integer = miImgWidth
@@ -604,6 +607,7 @@ ErrHandler:
             Using vStream As New IO.FileStream(vToFile, IO.FileMode.Create)
                 vBmp.Save(vStream, vFormat)
             End Using
+            vBmp.Dispose()
             If FileExists(vToFile) Then
                 ' In AVM mode the photo is only saved locally and is not queued for upload.
                 If msAVMMode = "Y" Then
