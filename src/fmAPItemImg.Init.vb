@@ -96,7 +96,7 @@ Err_Proc:
         Resume Next
     End Function
 
-    Private Sub fmAP103_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub fmAPItemImg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error Resume Next
         ' Clicking the first type button selects the first category on load. Errors are ignored so
         ' a missing button does not block loading.
@@ -106,9 +106,9 @@ Err_Proc:
     Private Sub initForm()
         Dim iMaxTypeCol As Integer
         Dim iMaxTypeRow As Integer
-        Dim sChkMenuExt As String
+        Dim sCmdArg As String
         On Error GoTo Err_Proc
-        Dim vBIG5JP As String
+        Dim sText As String
         Dim oToolTip As New ToolTip()
 
         oToolTip.SetToolTip(lblProgID, App.UpdateDate)
@@ -120,38 +120,38 @@ Err_Proc:
         If goFC.IsOpen Then
             WriteLog("DB connect OK")
         Else
-            vBIG5JP = "DB連線錯誤::" & gCntStr
-            frmMsg.ShowMsg(vBIG5JP, "", False)
+            sText = "DB連線錯誤::" & gCntStr
+            frmMsg.ShowMsg(sText, "", False)
             End
         End If
 
         '14. 商品變更作業: MENU資料庫連線
         If InStr(gCntStr, "BHQ", CompareMethod.Text) > 1 Then
             '內部檔
-            vBIG5JP = gCntStr
+            sText = gCntStr
             WriteLog(_T("BHQ資料庫", ""))
         Else
             ' Otherwise the menu connection is the main one with BKSQL replaced by BK35MENU. A
             ' failure there is only logged.
-            vBIG5JP = gCntStr.Replace("BKSQL", "BK35MENU")
+            sText = gCntStr.Replace("BKSQL", "BK35MENU")
         End If
-        mCntIDMENU = New FitsConnection(vBIG5JP)
+        mCntIDMENU = New FitsConnection(sText)
         If mCntIDMENU.IsOpen Then
             WriteLog("DB connect OK")
         Else
-            vBIG5JP = "DB連線錯誤::"
-            WriteLog(vBIG5JP)
+            sText = "DB連線錯誤::"
+            WriteLog(sText)
         End If
 
         msBIG5JP = getIni(gINIFile, "PARAM", "BIG5JP")
-        vBIG5JP = "BIG5JP=" & msBIG5JP
-        WriteLog(vBIG5JP)
+        sText = "BIG5JP=" & msBIG5JP
+        WriteLog(sText)
         If (msBIG5JP = "Y") Then
             Call InitJPCode()
         End If
 
-        vBIG5JP = getIni(gINIFile, "PARAM", "ImgWidth")
-        miImgWidth = CInt(Val(vBIG5JP))
+        sText = getIni(gINIFile, "PARAM", "ImgWidth")
+        miImgWidth = CInt(Val(sText))
         ' A missing or out-of-range value falls back to 640. For example, blank gives Val 0 and
         ' then 640, and "2000" also gives 640.
         If (miImgWidth < 300 Or miImgWidth > 1024) Then
@@ -241,8 +241,8 @@ Err_Proc:
             chkNoMPO.Visible = False
 
             msAVMJSONPath = getIni("PARAM", "AVMJSONPath")
-            vBIG5JP = "AVMJSONPath=" & msAVMJSONPath
-            WriteLog(vBIG5JP)
+            sText = "AVMJSONPath=" & msAVMJSONPath
+            WriteLog(sText)
         End If
 
         ' The JSON export button is offered only when no FTP host is configured.
@@ -255,36 +255,36 @@ Err_Proc:
         msTblInfoAreaName = getIni("TblInfoAreaName")
         WriteLog("TblInfoAreaName=" & msTblInfoAreaName)
 
-        Dim sHistCmd() As String
-        sHistCmd = System.Environment.GetCommandLineArgs()
+        Dim sArgs() As String
+        sArgs = System.Environment.GetCommandLineArgs()
         Dim ix As Integer
-        For ix = 0 To sHistCmd.Length - 1
-            WriteLog("CommandLineArgs=" & sHistCmd(ix))
+        For ix = 0 To sArgs.Length - 1
+            WriteLog("CommandLineArgs=" & sArgs(ix))
         Next
 
         ' Index 0 is the executable path, so the first real argument is index 1.
-        If (sHistCmd.Length > 1) Then
-            sChkMenuExt = UCase(sHistCmd(1))
+        If (sArgs.Length > 1) Then
+            sCmdArg = UCase(sArgs(1))
         End If
 
         ' AG:自動圖片轉檔, 
         ' GF:GOLDEN:功能至轉出JSON檔給手機使用
-        Select Case sChkMenuExt
+        Select Case sCmdArg
             ' In AG/GF mode the menu JSON is exported and the process ends without interactive
             ' use.
             Case "AG", "GF"
-                vBIG5JP = _T("MENU自動轉出" & sChkMenuExt, "")
-                WriteLog(vBIG5JP)
+                sText = _T("MENU自動轉出" & sCmdArg, "")
+                WriteLog(sText)
                 If (mfcMenuExt.IsOpen = False) Then
-                    vBIG5JP = _T("無法開啟延伸資料庫, 無法作業", "")
-                    frmMsg.ShowMsg(vBIG5JP, "", False)
+                    sText = _T("無法開啟延伸資料庫, 無法作業", "")
+                    frmMsg.ShowMsg(sText, "", False)
                     ' Without the extension database the export is skipped and the form stays
                     ' open.
                     Return
                 End If
                 Call MPO_JSONMenuGen(msUploadDir)
-                vBIG5JP = _T("手機點餐MENU檔轉出:" & msUploadDir, "")
-                frmMsg.ShowMsg(vBIG5JP, "", False)
+                sText = _T("手機點餐MENU檔轉出:" & msUploadDir, "")
+                frmMsg.ShowMsg(sText, "", False)
                 End
 
         End Select
@@ -369,15 +369,15 @@ Err_Proc:
         Dim rs As FitsRS
         Dim sSQL As String
         Dim ixLimit As Integer
-        Dim sGetItemImgSql As String
+        Dim sMenuID As String
 
         SetTypeRowCol = False
         sSQL = ""
-        sGetItemImgSql = ""
-        If (goFC.GetParamValue("MenuID", sGetItemImgSql) = False) Then
-            sGetItemImgSql = ""
+        sMenuID = ""
+        If (goFC.GetParamValue("MenuID", sMenuID) = False) Then
+            sMenuID = ""
         Else
-            sGetItemImgSql = UCase(Trim(sGetItemImgSql))
+            sMenuID = UCase(Trim(sMenuID))
         End If
         sSQL = " WHERE TypeNo < 1000 "
         sSQL = sSQL & "  and not ( remark like '%POS%' ) "
@@ -429,21 +429,21 @@ Err_Proc:
     End Function
 
     Private Sub DispMENUTYPE(Optional ByVal psTypeNo As String = "")
-        Dim i As Object
+        Dim i As Integer
         On Error GoTo Err_Proc
         Dim ixCnt, ixLimit As Integer
         Dim rs As FitsRS
         Dim sCountType As String
-        Dim vCount As Object
-        Dim sGetItemImgSql As String
+        Dim vCount As Integer
+        Dim sParamValue As String
         Dim sRemark As String
         Dim oButton As Button
 
-        sGetItemImgSql = ""
-        If (mCnt.GetParamValue("", sGetItemImgSql) = False) Then
-            sGetItemImgSql = ""
+        sParamValue = ""
+        If (mCnt.GetParamValue("", sParamValue) = False) Then
+            sParamValue = ""
         Else
-            sGetItemImgSql = UCase(Trim(sGetItemImgSql))
+            sParamValue = UCase(Trim(sParamValue))
         End If
 
         vSQL = "SELECT Count(TypeName) as CountType "
