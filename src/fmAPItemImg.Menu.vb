@@ -17,10 +17,10 @@ Partial Public Class fmAPItemImg
         ' the next statement.
         On Error GoTo ErrHandler
         Dim vButton As Button = sender
-        Dim vTag As Object = vButton.Tag & ""
-        Dim vText As Object = vButton.Text
+        Dim vTag As String = vButton.Tag & ""
+        Dim vText As String = vButton.Text
         Dim vBackColor As Color = vButton.BackColor
-        Dim vRNo As Integer
+        Dim vRecAffected As Integer
         ' The next-page type button only pages the type buttons, using its own tag.
         If vText = _T("下一頁", "") Then
             DispMENUTYPE(vTag)
@@ -51,7 +51,7 @@ Partial Public Class fmAPItemImg
                 vSQL = vSQL & " , " & QuotStr(vText, False)
                 vSQL = vSQL & " , " & QuotStr("", False)
                 vSQL = vSQL & " , " & mfcMenuExt.GetDateString & ")"
-                mfcMenuExt.Execute(vSQL, vRNo)
+                mfcMenuExt.Execute(vSQL, vRecAffected)
                 WriteLog("Add ItemExt for Type: " & vItemCode)
             Else
                 txtTypeNameENG.Text = vRS("ItemDscpENG") & ""
@@ -68,8 +68,8 @@ ErrHandler:
     Private Sub DispItemByNo(psTypeNo As String, pTypeColor As Color, piPage As Integer)
         On Error GoTo ErrHandler
         Dim vRS As FitsRS
-        ' Page N covers ItemNo (N-1)*ItemMax+1 to N*ItemMax. With ItemMax = 20, page 2 covers
-        ' 21..40.
+        ' Page N covers ItemNo (N-1)*ItemMax+1 to N*ItemMax. With ItemMax = 30, page 2 covers
+        ' 31..60.
         Dim vStartItemNo As Integer = (piPage - 1) * ItemMax + 1
         Dim vEndItemNo As Integer = piPage * ItemMax
         vSQL = "SELECT RNo, ItemNo, ItemName, Remark,ItemCode, ImgFile FROM MENUITEM"
@@ -78,7 +78,7 @@ ErrHandler:
         vSQL = vSQL & "   AND ItemNo < 900  "
         vSQL = vSQL & "   AND ItemNo >= " & vStartItemNo
         ' Reads one page past the end so that any row above vEndItemNo shows there is a next page.
-        ' With ItemMax = 20, page 2 reads up to 60.
+        ' With ItemMax = 30, page 2 reads up to 90.
         vSQL = vSQL & "   AND ItemNo <= " & (vEndItemNo + ItemMax)
         vSQL = vSQL & " ORDER BY ItemNo"
         vRS = mCnt.Execute(vSQL)
@@ -376,9 +376,8 @@ ErrHandler:
                 vButton.Height = vHeight
                 vButton.Left = vSpace + jj * (vSpace + vWidth)
                 vButton.Top = vSpace + ii * (vSpace + vHeight)
-                Dim vFont As Font = vButton.Font
                 vButton.FlatStyle = FlatStyle.Standard
-                pPanel.Controls.Add((vButton))
+                pPanel.Controls.Add(vButton)
                 ' The panel name decides the font, colour and click handler. Buttons on any other
                 ' panel get no click handler.
                 If pPanel.Name = "plMenuType" Then
@@ -410,22 +409,20 @@ ErrHandler:
     ''' </summary>
     Private Sub AddButton(RowCount As Integer, ColCount As Integer, ByRef pl As Panel,
                           ByRef pList As System.Collections.Generic.List(Of Button))
-        Dim vWidth As Integer
-        Dim vHeight As Integer
         Dim vTotalW As Integer = pl.Width - 4
         Dim vTotalH As Integer = pl.Height - 4
 
-        Dim vItemHeight As Integer = Int(vTotalW / ColCount) - 2
-        Dim vItemWidth As Integer = Int(vTotalH / RowCount) - 2
+        Dim vWidth As Integer = Int(vTotalW / ColCount) - 2
+        Dim vHeight As Integer = Int(vTotalH / RowCount) - 2
         Dim vStartNo As Integer = 1
 
         For ii As Integer = 1 To RowCount
             For jj As Integer = 1 To ColCount
                 Dim vButton As New Button
-                vButton.Width = vItemHeight
-                vButton.Height = vItemWidth
-                vButton.Left = 4 + (jj - 1) * (vItemHeight + 2)
-                vButton.Top = 4 + (ii - 1) * (vItemWidth + 2)
+                vButton.Width = vWidth
+                vButton.Height = vHeight
+                vButton.Left = 4 + (jj - 1) * (vWidth + 2)
+                vButton.Top = 4 + (ii - 1) * (vHeight + 2)
                 vButton.FlatStyle = FlatStyle.Standard
                 vButton.BackColor = Color.PaleGreen
                 pl.Controls.Add(vButton)
@@ -596,7 +593,7 @@ ErrHandler:
             Dim vWidth As Integer = miImgWidth
             ' Keeps the aspect ratio at a fixed width of miImgWidth. A 1920x1080 photo becomes
             ' 640x360.
-            Dim vHeight As Integer = CDbl(vWidth / vImage.Width * vImage.Height)
+            Dim vHeight As Integer = vWidth / vImage.Width * vImage.Height
             Dim vBmp As New Bitmap(vImage, vWidth, vHeight)
             Dim vToFile As String = msItemJPGDir & "\" & vFilename
             ' Any existing photo for this code is deleted before saving.
