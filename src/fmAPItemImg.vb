@@ -61,10 +61,6 @@ Partial Public Class fmAPItemImg
     Friend WithEvents txtDispName As System.Windows.Forms.TextBox
     Friend WithEvents Label16 As System.Windows.Forms.Label
 
-    ''' <summary>
-    ''' Module-level Dim fields are Private to this form and keep their values for as long as the
-    ''' form instance lives.
-    ''' </summary>
     Dim msMenuTypeSQLWhere As String
     Dim msTblInfoAreaName As String
     Dim msENG_JP As String
@@ -86,17 +82,11 @@ Partial Public Class fmAPItemImg
     Dim mItemPage As Integer
     Dim mTypePages As Integer
 
-    ''' <summary>
-    ''' A Const with no As clause takes its type from the literal, so TypeMax and ItemMax are
-    ''' Integer. Anything that uses them picks up a changed value only after a rebuild.
-    ''' </summary>
+    ' Types on one page of type buttons, and items on one page of item buttons.
     Const TypeMax = 35
     Const ItemMax = 30
 
-    ''' <summary>
-    ''' msTypeNo and miItemPage are separate from mTypePage and mItemPage. Writing to one field does
-    ''' not change the other.
-    ''' </summary>
+    ' The type shown on the item buttons, and the page of its items that they show.
     Dim msTypeNo As String
     Dim miItemPage As Integer
     Dim lang As String
