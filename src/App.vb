@@ -31,9 +31,9 @@ Class App
         Get
             Dim EXEFile As System.IO.FileInfo
             ' Assumes the executable is named after the assembly and sits in the startup folder.
-            Dim EXEVer As String = Path & "\" & EXEName & ".exe"
+            Dim EXEPath As String = Path & "\" & EXEName & ".exe"
 
-            EXEFile = New System.IO.FileInfo(EXEVer)
+            EXEFile = New System.IO.FileInfo(EXEPath)
             ' The file's last write time serves as the build date; the year-first format sorts in
             ' time order.
             Return Format(EXEFile.LastWriteTime, "yyyy-MM-dd HH:mm:ss")
@@ -42,11 +42,9 @@ Class App
 
     Shared ReadOnly Property PrevInstance() As Boolean
         Get
-            Dim iExeName As String
             Dim arProc() As System.Diagnostics.Process
 
-            iExeName = EXEName
-            arProc = System.Diagnostics.Process.GetProcessesByName(iExeName)
+            arProc = System.Diagnostics.Process.GetProcessesByName(EXEName)
             ' The list includes this process, so a count above one means another copy runs.
             If arProc.Length > 1 Then
                 Return True
