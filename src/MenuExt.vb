@@ -11,7 +11,7 @@ Public Class MenuExt
 	Private msENG_JP As String
 
 	Private Sub BackupOutFile(psFileName As String)
-		On Error GoTo L1
+		On Error GoTo Err_Proc
 
 		Dim sFile As String = psFileName & ".BAK"
 		If FileExists(sFile) = True Then
@@ -21,16 +21,16 @@ Public Class MenuExt
 		If FileExists(psFileName) = True Then
 			File.Move(psFileName, sFile)
 		End If
-L0:
+Err_Exit:
 		On Error Resume Next
 		Exit Sub
-L1:
+Err_Proc:
 		ErrorSave("BackupOutFile", "")
 		Resume Next
 	End Sub
 
 	Public Sub New(poFC As FitsConnection, psCntMenuExt As String, psBIG5JP As String, psENG_JP As String)
-		On Error GoTo L1
+		On Error GoTo Err_Proc
 
 		If psCntMenuExt = "" Then
 			msCntMenuExt = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=.\MenuExt.mdb;Persist Security Info=False"
@@ -59,16 +59,16 @@ L1:
 		msENG_JP = psENG_JP
 		lsMsg = "ENG_JP=" & msENG_JP
 		WriteLog(lsMsg)
-L0:
+Err_Exit:
 		On Error Resume Next
 		Exit Sub
-L1:
+Err_Proc:
 		ErrorProc("MenuExt_New")
 		Resume Next
 	End Sub
 
 	Private Sub InitJPCode()
-        On Error GoTo L1
+        On Error GoTo Err_Proc
 
         Dim lsData As String
         mUnicodeMap.Clear()
@@ -96,16 +96,16 @@ L1:
             End If
         Loop
         oFSR.Close()
-L0:
+Err_Exit:
         On Error Resume Next
         Exit Sub
-L1:
+Err_Proc:
         ErrorProc("InitJPCode")
         Resume Next
     End Sub
 
 	Private Function ConvBIG5JP(psUniStr As String) As String
-		On Error GoTo L1
+		On Error GoTo Err_Proc
 
 		Dim lsOut As String = psUniStr
 		If Me.mUnicodeMap.Count = 0 Then
@@ -127,17 +127,17 @@ L1:
 			End If
 		Next
 		lsOut = lsTmp
-L0:
+Err_Exit:
 		On Error Resume Next
 		Return lsOut
-L1:
+Err_Proc:
 		ErrorProc("ConvBIG5JP")
 		Resume Next
 		Return lsOut
 	End Function
 
 	Public Function MenuType2JSON(ByRef pRST As FitsRS, psFileName As String) As Boolean
-		On Error GoTo L1
+		On Error GoTo Err_Proc
 
 		Dim lbResult As Boolean = False
 		BackupOutFile(psFileName)
@@ -196,26 +196,25 @@ L1:
 		lsTmp = "]"
 		oFSW.Write(lsTmp)
 		lbResult = True
-L0:
+Err_Exit:
 		On Error Resume Next
 		oFSW.Close()
 		Return lbResult
-L1:
+Err_Proc:
 		ErrorSave("MenuType2JSON", "")
 		Resume Next
 		Return lbResult
 	End Function
 	Public Function MenuNote2JSON(ByRef pRST As FitsRS, psFileName As String) As Boolean
-        On Error GoTo L1
+        On Error GoTo Err_Proc
 
         Dim lbResult As Boolean = False
         BackupOutFile(psFileName)
 
         Dim oFSW As StreamWriter = New StreamWriter(psFileName, False, System.Text.Encoding.UTF8)
         Dim iRec, ii As Integer
-        Dim lsValue, lsTmp, lsItemNoTmp As String
+        Dim lsValue, lsTmp As String
         iRec = 0
-        lsItemNoTmp = ""
 
         lsTmp = "["
         oFSW.Write(lsTmp)
@@ -253,17 +252,17 @@ L1:
         lsTmp = "]"
         oFSW.Write(lsTmp)
         lbResult = True
-L0:
+Err_Exit:
         On Error Resume Next
         oFSW.Close()
         Return lbResult
-L1:
+Err_Proc:
         ErrorSave("MenuNote2JSON", "")
         Resume Next
         Return lbResult
     End Function
     Public Function MenuItem2JSON(ByRef pRST As FitsRS, psFileName As String, psHttpImgDir As String) As Boolean
-        On Error GoTo L3
+        On Error GoTo Err_Proc
 
         Dim lbResult As Boolean = False
         BackupOutFile(psFileName)
@@ -303,7 +302,7 @@ L1:
                             lsValue = ConvBIG5JP(lsValue)
                         End If
                     Case "KPTYPE"
-                        GoTo L0
+                        GoTo Write_Field
                     Case "IMGFILE"
                         If lsItemCode <> "" Then
                             lsValue = psHttpImgDir & "/" & lsItemCode & ".jpg"
@@ -316,7 +315,7 @@ L1:
                                 lsRemark = oRS("ItemDscp") & ""
                                 liNoMPO = ValFS(oRS("NoMPO") & "")
                                 If liNoMPO > 0 Then
-                                    GoTo L1
+                                    GoTo Next_Row
                                 End If
                                 If msENG_JP = "Y" Then
                                     lsTmp = lsTmp & FitsDB.QuotJSON("ItemNameENG") & ":" & FitsDB.QuotJSON(oRS("ItemNameENG") & "") & ","
@@ -333,30 +332,30 @@ L1:
                             End If
                         End If
                 End Select
-L0:
+Write_Field:
                 lsTmp = lsTmp & FitsDB.QuotJSON(pRST.FieldName(ii)) & ":" & FitsDB.QuotJSON(lsValue)
             Next
             iRec = iRec + 1
             lsTmp &= "}"
             oFSW.Write(lsTmp)
-L1:
+Next_Row:
             pRST.MoveNext()
         Loop
         lsTmp = "]"
         oFSW.Write(lsTmp)
         lbResult = True
-L2:
+Err_Exit:
         On Error Resume Next
         oFSW.Close()
         Return lbResult
-L3:
+Err_Proc:
         ErrorSave("MenuItem2JSON", "")
         Resume Next
         Return lbResult
     End Function
 
 	Public Function ID_USER_2JSON(ByRef pRST As FitsRS, psFileName As String) As Boolean
-		On Error GoTo L1
+		On Error GoTo Err_Proc
 
 		Dim lbResult As Boolean = False
 		If FileExists(psFileName) = True Then
@@ -365,9 +364,8 @@ L3:
 		End If
 		Dim oFSW As StreamWriter = New StreamWriter(psFileName, False, System.Text.Encoding.UTF8)
 		Dim iRec, ii As Integer
-		Dim lsValue, lsTmp, lsSQL As String
+		Dim lsValue, lsTmp As String
 		iRec = 0
-		lsSQL = ""
 
 		lsTmp = "["
 		oFSW.Write(lsTmp)
@@ -389,8 +387,6 @@ L3:
 					Case "USERPWD"
 						If lsValue.Length >= 4 Then
 							lsValue = DecryptPWD(lsValue)
-						Else
-							lsValue = lsValue
 						End If
 						' Published as the password's SHA-256 (lower-case hex, as PHP's hash('sha256', ...)), never as plain text.
 						lsValue = BitConverter.ToString(Security.Cryptography.SHA256.Create().ComputeHash(System.Text.Encoding.UTF8.GetBytes(lsValue))).Replace("-", "").ToLower()
@@ -405,23 +401,22 @@ L3:
 		lsTmp = "]"
 		oFSW.Write(lsTmp)
 		lbResult = True
-L0:
+Err_Exit:
 		On Error Resume Next
 		oFSW.Close()
 		Return lbResult
-L1:
+Err_Proc:
 		ErrorSave("ID_USER_2JSON", "")
 		Resume Next
 		Return lbResult
 	End Function
 
 	Public Function genJSONFile(psFilePath As String, psHttpImgDir As String) As Boolean
-		On Error GoTo L1
+		On Error GoTo Err_Proc
 
 		Dim bResult As Boolean = False
 		Dim oRS As FitsRS
 
-		Dim lsSQL As String = ""
 		Dim lsMsg As String = ""
 		If mfcMenuExt.IsOpen = False Then
 			lsMsg = _T("MenuExt資料庫未開啟", "") & ":" & mfcMenuExt.ConnectionString
@@ -481,10 +476,10 @@ L1:
 		ID_USER_2JSON(oRS, psFilePath & "\" & "ID_USER.php")
 
 		bResult = True
-L0:
+Err_Exit:
 		On Error Resume Next
 		Return bResult
-L1:
+Err_Proc:
 		ErrorSave("genJSONFile", "")
 		Resume Next
 		Return bResult
